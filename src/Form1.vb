@@ -186,6 +186,8 @@ Public Class Form1
 
                 ' clear listview
                 ListView1.Items.Clear()
+                ' keep DIR ID order while rows are added, so Items(i) is the new row
+                ListView1.ListViewItemSorter = New ListViewItemComparerNum(0)
 
                 ' process
                 For AdvProg = 0 To (DirInfo.Length - 1) Step SizeofDirEntry
@@ -359,6 +361,7 @@ Public Class Form1
                 lblFileCount.Text = "Archive loaded successfully."
 
                 ' enable controls
+                ListView1.ListViewItemSorter = PrimitiveComparer
                 ListView1.EndUpdate()
                 ListView1.Enabled = True
                 tsmAll.Enabled = True
@@ -378,7 +381,7 @@ Public Class Form1
         Dim TempItem As ListViewItem
         Dim TempEntry As DirEntry
         Dim AllFile As Byte()
-        Dim iterator As Integer
+        Dim iterator, extracted As Integer
 
         ' check if something is even selected
         If ListView1.SelectedItems.Count = 0 Then
@@ -439,8 +442,7 @@ Public Class Form1
                 ' "C:\output\x.dff" by prefix.
                 Dim ExtractBase As String = IO.Path.GetFullPath(saveExtract.SelectedPath).TrimEnd(IO.Path.DirectorySeparatorChar, IO.Path.AltDirectorySeparatorChar) & IO.Path.DirectorySeparatorChar
                 If Not ExtractTarget.StartsWith(ExtractBase, StringComparison.OrdinalIgnoreCase) Then
-                    ' A skipped entry still advances the counter, so the percentage and the final
-                    ' count include it.
+                    ' A skipped entry still advances the counter, so the percentage includes it.
                     iterator += 1
                     Continue For
                 End If
@@ -449,13 +451,14 @@ Public Class Form1
                 ExtractStream = New IO.FileStream(ExtractTarget, IO.FileMode.Create)
                 ExtractStream.Write(AllFile, 0, TempEntry.FileSize * 1024)
                 ExtractStream.Close()
+                extracted += 1
 
                 ' increment iterator
                 iterator += 1
             Next
 
             ' done
-            lblFileCount.Text = ListView1.SelectedItems.Count & " file(s) have been successfully extracted!"
+            lblFileCount.Text = extracted & " file(s) have been successfully extracted!"
             StatusStrip1.Refresh()
             ListView1.Enabled = True
             ListView1.Enabled = True
