@@ -67,7 +67,7 @@ Partial Class Form_Type
         'radDFFAll
         '
         Me.radDFFAll.AutoSize = True
-        Me.radDFFAll.Location = New System.Drawing.Point(267, 235)
+        Me.radDFFAll.Location = New System.Drawing.Point(3, 33)
         Me.radDFFAll.Name = "radDFFAll"
         Me.radDFFAll.Size = New System.Drawing.Size(65, 17)
         Me.radDFFAll.TabIndex = 6
@@ -177,7 +177,7 @@ Partial Class Form_Type
         'radTXDUnk
         '
         Me.radTXDUnk.AutoSize = True
-        Me.radTXDUnk.Location = New System.Drawing.Point(306, 136)
+        Me.radTXDUnk.Location = New System.Drawing.Point(291, 129)
         Me.radTXDUnk.Name = "radTXDUnk"
         Me.radTXDUnk.Size = New System.Drawing.Size(70, 17)
         Me.radTXDUnk.TabIndex = 31
@@ -188,7 +188,7 @@ Partial Class Form_Type
         'radTXD36SA
         '
         Me.radTXD36SA.AutoSize = True
-        Me.radTXD36SA.Location = New System.Drawing.Point(210, 136)
+        Me.radTXD36SA.Location = New System.Drawing.Point(195, 129)
         Me.radTXD36SA.Name = "radTXD36SA"
         Me.radTXD36SA.Size = New System.Drawing.Size(88, 17)
         Me.radTXD36SA.TabIndex = 30
@@ -199,7 +199,7 @@ Partial Class Form_Type
         'radTXD34VC
         '
         Me.radTXD34VC.AutoSize = True
-        Me.radTXD34VC.Location = New System.Drawing.Point(114, 136)
+        Me.radTXD34VC.Location = New System.Drawing.Point(99, 129)
         Me.radTXD34VC.Name = "radTXD34VC"
         Me.radTXD34VC.Size = New System.Drawing.Size(88, 17)
         Me.radTXD34VC.TabIndex = 29
@@ -210,7 +210,7 @@ Partial Class Form_Type
         'radTXD33VC
         '
         Me.radTXD33VC.AutoSize = True
-        Me.radTXD33VC.Location = New System.Drawing.Point(18, 136)
+        Me.radTXD33VC.Location = New System.Drawing.Point(3, 129)
         Me.radTXD33VC.Name = "radTXD33VC"
         Me.radTXD33VC.Size = New System.Drawing.Size(88, 17)
         Me.radTXD33VC.TabIndex = 28
@@ -243,7 +243,7 @@ Partial Class Form_Type
         'radTXD30
         '
         Me.radTXD30.AutoSize = True
-        Me.radTXD30.Location = New System.Drawing.Point(114, 113)
+        Me.radTXD30.Location = New System.Drawing.Point(99, 106)
         Me.radTXD30.Name = "radTXD30"
         Me.radTXD30.Size = New System.Drawing.Size(83, 17)
         Me.radTXD30.TabIndex = 25
@@ -254,7 +254,7 @@ Partial Class Form_Type
         'radTXDAll
         '
         Me.radTXDAll.AutoSize = True
-        Me.radTXDAll.Location = New System.Drawing.Point(18, 113)
+        Me.radTXDAll.Location = New System.Drawing.Point(3, 106)
         Me.radTXDAll.Name = "radTXDAll"
         Me.radTXDAll.Size = New System.Drawing.Size(67, 17)
         Me.radTXDAll.TabIndex = 24
@@ -275,6 +275,13 @@ Partial Class Form_Type
         Me.GroupBox1.Controls.Add(Me.radDFFUnk)
         Me.GroupBox1.Controls.Add(Me.radOther)
         Me.GroupBox1.Controls.Add(Me.radDFF36SA)
+        Me.GroupBox1.Controls.Add(Me.radTXDUnk)
+        Me.GroupBox1.Controls.Add(Me.radTXD36SA)
+        Me.GroupBox1.Controls.Add(Me.radTXD34VC)
+        Me.GroupBox1.Controls.Add(Me.radTXD33VC)
+        Me.GroupBox1.Controls.Add(Me.radTXD30)
+        Me.GroupBox1.Controls.Add(Me.radTXDAll)
+        Me.GroupBox1.Controls.Add(Me.radDFFAll)
         Me.GroupBox1.Location = New System.Drawing.Point(15, 7)
         Me.GroupBox1.Name = "GroupBox1"
         Me.GroupBox1.Size = New System.Drawing.Size(405, 214)
@@ -287,13 +294,6 @@ Partial Class Form_Type
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(429, 264)
-        Me.Controls.Add(Me.radTXDUnk)
-        Me.Controls.Add(Me.radTXD36SA)
-        Me.Controls.Add(Me.radTXD34VC)
-        Me.Controls.Add(Me.radTXD33VC)
-        Me.Controls.Add(Me.radTXD30)
-        Me.Controls.Add(Me.radTXDAll)
-        Me.Controls.Add(Me.radDFFAll)
         Me.Controls.Add(Me.btnSelect)
         Me.Controls.Add(Me.Label1)
         Me.Controls.Add(Me.GroupBox1)

@@ -2,8 +2,7 @@ Public Class Form_Type
 
     Private Sub btnSelect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelect.Click
 
-        ' Buttons inside GroupBox1 and those on the form are separate radio groups, so two can be
-        ' checked at once; the first match in this chain wins. With none checked, nothing is
+        ' All buttons are in GroupBox1, so one at most is checked. With none checked, nothing is
         ' selected.
         If radDFFAll.Checked = True Then
             Dim i As Integer
