@@ -35,18 +35,26 @@ Module Driver
     Sub Click(ByVal item As ToolStripMenuItem, ByVal ParamArray answers() As Action(Of Form))
         Dim pending As New Queue(Of Action(Of Form))(answers)
         Dim seen As New List(Of Form)
+        Dim failure As Exception = Nothing
         Dim ticker As New Timer With {.Interval = 50}
         AddHandler ticker.Tick, Sub()
                                     For Each dialog As Form In Application.OpenForms.Cast(Of Form).ToArray()
                                         If pending.Count > 0 AndAlso dialog.Modal AndAlso dialog.Visible AndAlso Not seen.Contains(dialog) Then
                                             seen.Add(dialog)
-                                            pending.Dequeue()(dialog)
+                                            Try
+                                                pending.Dequeue()(dialog)
+                                            Catch ex As Exception
+                                                ' close the dialog rather than hang in its modal loop
+                                                failure = ex
+                                                dialog.Close()
+                                            End Try
                                         End If
                                     Next
                                 End Sub
         ticker.Start()
         item.PerformClick()
         ticker.Dispose()
+        If failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
         Assert.Empty(pending)
     End Sub
 
