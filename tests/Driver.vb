@@ -63,6 +63,14 @@ Module Driver
         Return Sub(dialog) FindButton(dialog, text).PerformClick()
     End Function
 
+    ' an answer that checks the dialog's title, then clicks its button
+    Function Press(ByVal text As String, ByVal title As String) As Action(Of Form)
+        Return Sub(dialog)
+                   Assert.Equal(title, dialog.Text)
+                   Press(text)(dialog)
+               End Sub
+    End Function
+
     Private Function FindButton(ByVal parent As Control, ByVal text As String) As Button
         For Each child As Control In parent.Controls
             If TypeOf child Is Button AndAlso child.Text.Replace("&", "") = text Then Return child
