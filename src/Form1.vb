@@ -102,10 +102,10 @@ Public Class Form1
 
         ' have the user select the archive and make sure it's a valid file
         If openIMG.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            ' The directory file is the archive path with every lowercase ".img" replaced by
-            ' ".dir", e.g. gta3.img → gta3.dir. New, Add, Delete and Rebuild derive it the same
-            ' way.
-            DirFile = openIMG.FileName.Replace(".img", ".dir")
+            ' The directory file is the archive path with its extension changed to ".dir", e.g.
+            ' gta3.img → gta3.dir and GTA3.IMG → GTA3.dir. New, Add, Delete and Rebuild derive it
+            ' the same way.
+            DirFile = IO.Path.ChangeExtension(openIMG.FileName, ".dir")
             If My.Computer.FileSystem.GetFileInfo(DirFile).Exists = False Then
                 MessageBox.Show("There is no .DIR directory file associated with this archive.  The archive failed to load.", "Load Failed", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
             Else
@@ -518,7 +518,7 @@ Public Class Form1
 
         ' create a new archive
         If saveNew.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            DirName = saveNew.FileName.Replace(".img", ".dir")
+            DirName = IO.Path.ChangeExtension(saveNew.FileName, ".dir")
             ' Both files are created empty, and an empty directory loads as zero entries.
             IO.File.Create(saveNew.FileName).Close()
             IO.File.Create(DirName).Close()
@@ -584,7 +584,7 @@ Public Class Form1
 
                 ' write the file to the archive
                 ArchiveName = openIMG.FileName
-                DirName = openIMG.FileName.Replace(".img", ".dir")
+                DirName = IO.Path.ChangeExtension(openIMG.FileName, ".dir")
 
                 ' read the file from the computer
                 NewStream = New IO.FileStream(TempName, IO.FileMode.Open, IO.FileAccess.Read)
@@ -853,7 +853,7 @@ Public Class Form1
 
 
             ' create a temporary file stream which the dir file stream will write to
-            TempStream = New IO.FileStream(openIMG.FileName.Replace(".img", ".tmpd"), IO.FileMode.Create)
+            TempStream = New IO.FileStream(IO.Path.ChangeExtension(openIMG.FileName, ".tmpd"), IO.FileMode.Create)
             DeleteIterator = 0
             NewID = 0
             Dim TempBuffer As Byte()
@@ -922,11 +922,11 @@ Public Class Form1
             ListView1.EndUpdate()
 
             ' if all files are reordered and there isn't any holes in between, delete them
-            If NewID * SizeofDirEntry = My.Computer.FileSystem.GetFileInfo(openIMG.FileName.Replace(".img", ".tmpd")).Length Then
+            If NewID * SizeofDirEntry = My.Computer.FileSystem.GetFileInfo(IO.Path.ChangeExtension(openIMG.FileName, ".tmpd")).Length Then
                 ' just rewrite the whole directory file
-                My.Computer.FileSystem.DeleteFile(openIMG.FileName.Replace(".img", ".dir"))
-                My.Computer.FileSystem.CopyFile(openIMG.FileName.Replace(".img", ".tmpd"), openIMG.FileName.Replace(".img", ".dir"))
-                My.Computer.FileSystem.DeleteFile(openIMG.FileName.Replace(".img", ".tmpd"))
+                My.Computer.FileSystem.DeleteFile(IO.Path.ChangeExtension(openIMG.FileName, ".dir"))
+                My.Computer.FileSystem.CopyFile(IO.Path.ChangeExtension(openIMG.FileName, ".tmpd"), IO.Path.ChangeExtension(openIMG.FileName, ".dir"))
+                My.Computer.FileSystem.DeleteFile(IO.Path.ChangeExtension(openIMG.FileName, ".tmpd"))
 
                 ' ...and then delete the list items
                 NewID = 0
@@ -948,7 +948,7 @@ Public Class Form1
                 ListView1.SelectedItems.Clear()
                 ListView1.Refresh()
             Else
-                My.Computer.FileSystem.DeleteFile(openIMG.FileName.Replace(".img", ".tmpd"))
+                My.Computer.FileSystem.DeleteFile(IO.Path.ChangeExtension(openIMG.FileName, ".tmpd"))
                 lblFileCount.Text = "Delete operation failed."
                 MessageBox.Show("Delete was unsuccessful.  The archive has remained unharmed.")
             End If
@@ -980,8 +980,8 @@ Public Class Form1
             ListView1.ListViewItemSorter = New ListViewItemComparerNum(0)
 
             ' create the new files
-            ImgStream = New IO.FileStream(openIMG.FileName.Replace(".img", ".tmpi"), IO.FileMode.Create)
-            DirStream = New IO.FileStream(openIMG.FileName.Replace(".img", ".tmpd"), IO.FileMode.Create)
+            ImgStream = New IO.FileStream(IO.Path.ChangeExtension(openIMG.FileName, ".tmpi"), IO.FileMode.Create)
+            DirStream = New IO.FileStream(IO.Path.ChangeExtension(openIMG.FileName, ".tmpd"), IO.FileMode.Create)
             TempStream = New IO.FileStream(openIMG.FileName, IO.FileMode.Open, IO.FileAccess.Read)
 
             ' reset variables and begin
@@ -1049,17 +1049,17 @@ Public Class Form1
             DirStream.Close()
 
             ' Finish rebuild
-            If ImgIterator * SizeofDirEntry = My.Computer.FileSystem.GetFileInfo(openIMG.FileName.Replace(".img", ".tmpd")).Length Then
+            If ImgIterator * SizeofDirEntry = My.Computer.FileSystem.GetFileInfo(IO.Path.ChangeExtension(openIMG.FileName, ".tmpd")).Length Then
                 My.Computer.FileSystem.DeleteFile(openIMG.FileName)
                 ' RenameFile takes only a new name, not a path, so the name part of the original
                 ' path is passed. The original is deleted first so that name is free.
-                My.Computer.FileSystem.RenameFile(openIMG.FileName.Replace(".img", ".tmpi"), My.Computer.FileSystem.GetFileInfo(openIMG.FileName).Name)
-                My.Computer.FileSystem.DeleteFile(openIMG.FileName.Replace(".img", ".dir"))
-                My.Computer.FileSystem.RenameFile(openIMG.FileName.Replace(".img", ".tmpd"), My.Computer.FileSystem.GetFileInfo(openIMG.FileName.Replace(".img", ".dir")).Name)
+                My.Computer.FileSystem.RenameFile(IO.Path.ChangeExtension(openIMG.FileName, ".tmpi"), My.Computer.FileSystem.GetFileInfo(openIMG.FileName).Name)
+                My.Computer.FileSystem.DeleteFile(IO.Path.ChangeExtension(openIMG.FileName, ".dir"))
+                My.Computer.FileSystem.RenameFile(IO.Path.ChangeExtension(openIMG.FileName, ".tmpd"), My.Computer.FileSystem.GetFileInfo(IO.Path.ChangeExtension(openIMG.FileName, ".dir")).Name)
                 lblFileCount.Text = "The archive has been successfully rebuilt."
             Else
-                My.Computer.FileSystem.DeleteFile(openIMG.FileName.Replace(".img", ".tmpi"))
-                My.Computer.FileSystem.DeleteFile(openIMG.FileName.Replace(".img", ".tmpd"))
+                My.Computer.FileSystem.DeleteFile(IO.Path.ChangeExtension(openIMG.FileName, ".tmpi"))
+                My.Computer.FileSystem.DeleteFile(IO.Path.ChangeExtension(openIMG.FileName, ".tmpd"))
                 lblFileCount.Text = "Rebuild archive operation failed."
                 MessageBox.Show("The rebuild was unsuccessful.  The archive has remained unharmed.")
             End If

@@ -95,10 +95,10 @@ Module Driver
         Return data
     End Function
 
-    ' writes folder/test.img with the entries back to back and folder/test.dir with their records
-    Function MakeArchive(ByVal folder As String, ByVal names() As String, ByVal datas()() As Byte) As String
-        Dim img As String = Path.Combine(folder, "test.img")
-        Using imgStream As FileStream = File.Create(img), dirStream As FileStream = File.Create(Path.Combine(folder, "test.dir"))
+    ' writes folder/test.img (or the name given) with the entries back to back and its .dir with their records
+    Function MakeArchive(ByVal folder As String, ByVal names() As String, ByVal datas()() As Byte, Optional ByVal archive As String = "test.img") As String
+        Dim img As String = Path.Combine(folder, archive)
+        Using imgStream As FileStream = File.Create(img), dirStream As FileStream = File.Create(Path.ChangeExtension(img, ".dir"))
             For k As Integer = 0 To names.Length - 1
                 dirStream.Write(Record(imgStream.Position \ 2048, datas(k).Length \ 2048, names(k)), 0, 32)
                 imgStream.Write(datas(k), 0, datas(k).Length)
