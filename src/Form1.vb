@@ -570,7 +570,7 @@ Public Class Form1
                 ' process
                 NewEntry = New DirEntry
                 TempEntry = New DirEntry
-                NewEntry.FileName = IO.Path.GetFileName(TempName) & vbNullChar
+                NewEntry.FileName = Strings.Left(IO.Path.GetFileName(TempName), 24) & vbNullChar
                 NewEntry.FileSize = SectorMult * 2
                 NewEntry.InternalID = TempInt2
                 If TempInt2 > 0 Then
@@ -607,9 +607,9 @@ Public Class Form1
                 TempOffset = BitConverter.GetBytes(TempInt)
                 TempInt = NewEntry.FileSize / 2
                 TempSize = BitConverter.GetBytes(TempInt)
-                ' The name is padded to 24 bytes. A name of up to 23 characters plus the appended
-                ' null fits the field, and only 24 bytes reach the file. At 25 or more characters
-                ' the bytes no longer fit in the 33-byte header from index 8, and CopyTo throws.
+                ' The name is padded to 24 bytes. It was cut to 24 characters above, so with the
+                ' appended null it fits the 33-byte header from index 8, and only 24 bytes reach
+                ' the file.
                 TempID = ConvEnc.GetBytes(NewEntry.FileName.PadRight(24, vbNullChar))
                 TempHeader = New Byte(32) {}
 
