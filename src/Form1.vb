@@ -101,12 +101,15 @@ Public Class Form1
         Dim ExtComp As ULong
 
         ' have the user select the archive and make sure it's a valid file
+        ArchiveName = openIMG.FileName
         If openIMG.ShowDialog() = Windows.Forms.DialogResult.OK Then
             ' The directory file is the archive path with its extension changed to ".dir", e.g.
             ' gta3.img → gta3.dir and GTA3.IMG → GTA3.dir. New, Add, Delete and Rebuild derive it
             ' the same way.
             DirFile = IO.Path.ChangeExtension(openIMG.FileName, ".dir")
             If My.Computer.FileSystem.GetFileInfo(DirFile).Exists = False Then
+                ' keep the loaded archive, which the list still shows
+                openIMG.FileName = ArchiveName
                 MessageBox.Show("There is no .DIR directory file associated with this archive.  The archive failed to load.", "Load Failed", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
             Else
                 ' disable controls

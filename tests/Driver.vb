@@ -71,6 +71,14 @@ Module Driver
                End Sub
     End Function
 
+    ' an answer that types a path in a file dialog's editable "File name:" box, then clicks Open
+    Function TypeFileName(ByVal path As String) As Action(Of Form)
+        Return Sub(dialog)
+                   dialog.Controls.OfType(Of ComboBox).Single(Function(box) box.DropDownStyle = ComboBoxStyle.DropDown).Text = path
+                   Press("Open")(dialog)
+               End Sub
+    End Function
+
     Private Function FindButton(ByVal parent As Control, ByVal text As String) As Button
         For Each child As Control In parent.Controls
             If TypeOf child Is Button AndAlso child.Text.Replace("&", "") = text Then Return child
