@@ -431,6 +431,8 @@ Public Class Form1
 
                 ' remove illegal characters from the filename
                 ExtractFileName = saveExtract.SelectedPath & "\" & TempEntry.FileName & vbNullChar
+                ' the name ends at its first null
+                ExtractFileName = ExtractFileName.Substring(0, ExtractFileName.IndexOf(vbNullChar))
                 ExtractFileName = ExtractFileName.Replace("\", "/")
                 ExtractFileName = ExtractFileName.Replace(vbTab, "")
                 ExtractFileName = ExtractFileName.Replace(Chr(34), "")
@@ -440,7 +442,7 @@ Public Class Form1
                 Next
 
                 ' make sure the entry stays inside the chosen folder
-                Dim ExtractTarget As String = IO.Path.GetFullPath(ExtractFileName.Substring(0, ExtractFileName.LastIndexOf(".") + 4))
+                Dim ExtractTarget As String = IO.Path.GetFullPath(ExtractFileName)
                 ' The base ends in exactly one separator, so a folder "C:\out" does not accept
                 ' "C:\output\x.dff" by prefix.
                 Dim ExtractBase As String = IO.Path.GetFullPath(saveExtract.SelectedPath).TrimEnd(IO.Path.DirectorySeparatorChar, IO.Path.AltDirectorySeparatorChar) & IO.Path.DirectorySeparatorChar
