@@ -25,8 +25,8 @@ Partial Class Form_Type
         Me.btnSelect = New System.Windows.Forms.Button()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.radDFFAll = New System.Windows.Forms.RadioButton()
-        Me.radDFF30 = New System.Windows.Forms.RadioButton()
         Me.radDFF30III = New System.Windows.Forms.RadioButton()
+        Me.radDFF32III = New System.Windows.Forms.RadioButton()
         Me.radDFF31III = New System.Windows.Forms.RadioButton()
         Me.radDFF33VC = New System.Windows.Forms.RadioButton()
         Me.radDFF34VC = New System.Windows.Forms.RadioButton()
@@ -39,8 +39,8 @@ Partial Class Form_Type
         Me.radTXD34VC = New System.Windows.Forms.RadioButton()
         Me.radTXD33VC = New System.Windows.Forms.RadioButton()
         Me.radTXD31III = New System.Windows.Forms.RadioButton()
+        Me.radTXD32III = New System.Windows.Forms.RadioButton()
         Me.radTXD30III = New System.Windows.Forms.RadioButton()
-        Me.radTXD30 = New System.Windows.Forms.RadioButton()
         Me.radTXDAll = New System.Windows.Forms.RadioButton()
         Me.GroupBox1 = New System.Windows.Forms.GroupBox()
         Me.GroupBox1.SuspendLayout()
@@ -75,27 +75,27 @@ Partial Class Form_Type
         Me.radDFFAll.Text = "DFF (All)"
         Me.radDFFAll.UseVisualStyleBackColor = True
         '
-        'radDFF30
-        '
-        Me.radDFF30.AutoSize = True
-        Me.radDFF30.Location = New System.Drawing.Point(99, 33)
-        Me.radDFF30.Name = "radDFF30"
-        Me.radDFF30.Size = New System.Drawing.Size(81, 17)
-        Me.radDFF30.TabIndex = 7
-        Me.radDFF30.Tag = "1"
-        Me.radDFF30.Text = "DFF 3.0 (III)"
-        Me.radDFF30.UseVisualStyleBackColor = True
-        '
         'radDFF30III
         '
         Me.radDFF30III.AutoSize = True
-        Me.radDFF30III.Location = New System.Drawing.Point(291, 33)
+        Me.radDFF30III.Location = New System.Drawing.Point(99, 33)
         Me.radDFF30III.Name = "radDFF30III"
         Me.radDFF30III.Size = New System.Drawing.Size(81, 17)
-        Me.radDFF30III.TabIndex = 8
-        Me.radDFF30III.Tag = "2"
-        Me.radDFF30III.Text = "DFF 3.2 (III)"
+        Me.radDFF30III.TabIndex = 7
+        Me.radDFF30III.Tag = "1"
+        Me.radDFF30III.Text = "DFF 3.0 (III)"
         Me.radDFF30III.UseVisualStyleBackColor = True
+        '
+        'radDFF32III
+        '
+        Me.radDFF32III.AutoSize = True
+        Me.radDFF32III.Location = New System.Drawing.Point(291, 33)
+        Me.radDFF32III.Name = "radDFF32III"
+        Me.radDFF32III.Size = New System.Drawing.Size(81, 17)
+        Me.radDFF32III.TabIndex = 8
+        Me.radDFF32III.Tag = "2"
+        Me.radDFF32III.Text = "DFF 3.2 (III)"
+        Me.radDFF32III.UseVisualStyleBackColor = True
         '
         'radDFF31III
         '
@@ -229,27 +229,27 @@ Partial Class Form_Type
         Me.radTXD31III.Text = "TXD 3.1 (III)"
         Me.radTXD31III.UseVisualStyleBackColor = True
         '
+        'radTXD32III
+        '
+        Me.radTXD32III.AutoSize = True
+        Me.radTXD32III.Location = New System.Drawing.Point(291, 106)
+        Me.radTXD32III.Name = "radTXD32III"
+        Me.radTXD32III.Size = New System.Drawing.Size(83, 17)
+        Me.radTXD32III.TabIndex = 26
+        Me.radTXD32III.Tag = "9"
+        Me.radTXD32III.Text = "TXD 3.2 (III)"
+        Me.radTXD32III.UseVisualStyleBackColor = True
+        '
         'radTXD30III
         '
         Me.radTXD30III.AutoSize = True
-        Me.radTXD30III.Location = New System.Drawing.Point(291, 106)
+        Me.radTXD30III.Location = New System.Drawing.Point(99, 106)
         Me.radTXD30III.Name = "radTXD30III"
         Me.radTXD30III.Size = New System.Drawing.Size(83, 17)
-        Me.radTXD30III.TabIndex = 26
-        Me.radTXD30III.Tag = "9"
-        Me.radTXD30III.Text = "TXD 3.2 (III)"
+        Me.radTXD30III.TabIndex = 25
+        Me.radTXD30III.Tag = "8"
+        Me.radTXD30III.Text = "TXD 3.0 (III)"
         Me.radTXD30III.UseVisualStyleBackColor = True
-        '
-        'radTXD30
-        '
-        Me.radTXD30.AutoSize = True
-        Me.radTXD30.Location = New System.Drawing.Point(99, 106)
-        Me.radTXD30.Name = "radTXD30"
-        Me.radTXD30.Size = New System.Drawing.Size(83, 17)
-        Me.radTXD30.TabIndex = 25
-        Me.radTXD30.Tag = "8"
-        Me.radTXD30.Text = "TXD 3.0 (III)"
-        Me.radTXD30.UseVisualStyleBackColor = True
         '
         'radTXDAll
         '
@@ -264,9 +264,9 @@ Partial Class Form_Type
         '
         'GroupBox1
         '
-        Me.GroupBox1.Controls.Add(Me.radDFF30)
         Me.GroupBox1.Controls.Add(Me.radDFF30III)
-        Me.GroupBox1.Controls.Add(Me.radTXD30III)
+        Me.GroupBox1.Controls.Add(Me.radDFF32III)
+        Me.GroupBox1.Controls.Add(Me.radTXD32III)
         Me.GroupBox1.Controls.Add(Me.radDFF31III)
         Me.GroupBox1.Controls.Add(Me.radTXD31III)
         Me.GroupBox1.Controls.Add(Me.radCOL)
@@ -279,7 +279,7 @@ Partial Class Form_Type
         Me.GroupBox1.Controls.Add(Me.radTXD36SA)
         Me.GroupBox1.Controls.Add(Me.radTXD34VC)
         Me.GroupBox1.Controls.Add(Me.radTXD33VC)
-        Me.GroupBox1.Controls.Add(Me.radTXD30)
+        Me.GroupBox1.Controls.Add(Me.radTXD30III)
         Me.GroupBox1.Controls.Add(Me.radTXDAll)
         Me.GroupBox1.Controls.Add(Me.radDFFAll)
         Me.GroupBox1.Location = New System.Drawing.Point(15, 7)
@@ -314,8 +314,8 @@ Partial Class Form_Type
     Friend WithEvents btnSelect As System.Windows.Forms.Button
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents radDFFAll As System.Windows.Forms.RadioButton
-    Friend WithEvents radDFF30 As System.Windows.Forms.RadioButton
     Friend WithEvents radDFF30III As System.Windows.Forms.RadioButton
+    Friend WithEvents radDFF32III As System.Windows.Forms.RadioButton
     Friend WithEvents radDFF31III As System.Windows.Forms.RadioButton
     Friend WithEvents radDFF33VC As System.Windows.Forms.RadioButton
     Friend WithEvents radDFF34VC As System.Windows.Forms.RadioButton
@@ -328,8 +328,8 @@ Partial Class Form_Type
     Friend WithEvents radTXD34VC As System.Windows.Forms.RadioButton
     Friend WithEvents radTXD33VC As System.Windows.Forms.RadioButton
     Friend WithEvents radTXD31III As System.Windows.Forms.RadioButton
+    Friend WithEvents radTXD32III As System.Windows.Forms.RadioButton
     Friend WithEvents radTXD30III As System.Windows.Forms.RadioButton
-    Friend WithEvents radTXD30 As System.Windows.Forms.RadioButton
     Friend WithEvents radTXDAll As System.Windows.Forms.RadioButton
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
 End Class

@@ -11,9 +11,9 @@ Public Class Form_Type
             For i = 1 To 7
                 Form1.SelectItemByType(i)
             Next
-        ElseIf radDFF30.Checked = True Then
-            Form1.SelectItemByType(2)
         ElseIf radDFF30III.Checked = True Then
+            Form1.SelectItemByType(2)
+        ElseIf radDFF32III.Checked = True Then
             Form1.SelectItemByType(1)
 
         ElseIf radDFF31III.Checked = True Then
@@ -32,9 +32,9 @@ Public Class Form_Type
             For i = 8 To 14
                 Form1.SelectItemByType(i)
             Next
-        ElseIf radTXD30.Checked = True Then
-            Form1.SelectItemByType(9)
         ElseIf radTXD30III.Checked = True Then
+            Form1.SelectItemByType(9)
+        ElseIf radTXD32III.Checked = True Then
             Form1.SelectItemByType(8)
         ElseIf radTXD31III.Checked = True Then
             Form1.SelectItemByType(10)
