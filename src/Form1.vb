@@ -57,16 +57,16 @@ Public Class Form1
     Public PrimitiveComparer As System.Collections.IComparer = Nothing
 
     ' DFF/TXD count variables
+    Public DFF3200Count As Integer = 0
     Public DFF3003Count As Integer = 0
-    Public DFF3xxxCount As Integer = 0
     Public DFF3100Count As Integer = 0
     Public DFF3302Count As Integer = 0
     Public DFF3403Count As Integer = 0
     Public DFF3603Count As Integer = 0
     Public DFFUnkCount As Integer = 0
 
+    Public TXD3200Count As Integer = 0
     Public TXD3003Count As Integer = 0
-    Public TXD3xxxCount As Integer = 0
     Public TXD3100Count As Integer = 0
     Public TXD3302Count As Integer = 0
     Public TXD3403Count As Integer = 0
@@ -133,15 +133,15 @@ Public Class Form1
                 lblFileCount.Text = "Loading archive..."
 
                 ' reset total count variables
+                DFF3200Count = 0
                 DFF3003Count = 0
-                DFF3xxxCount = 0
                 DFF3100Count = 0
                 DFF3302Count = 0
                 DFF3403Count = 0
                 DFF3603Count = 0
                 DFFUnkCount = 0
+                TXD3200Count = 0
                 TXD3003Count = 0
-                TXD3xxxCount = 0
                 TXD3100Count = 0
                 TXD3302Count = 0
                 TXD3403Count = 0
@@ -237,11 +237,11 @@ Public Class Form1
 
                         Select Case ExtComp
                             Case 134283263 ' 3.2
-                                DFF3003Count += 1
+                                DFF3200Count += 1
                                 TempEntry.FileType = 1
                                 ListView1.Items(i).SubItems.Add("DFF 3.2 (GTA:III)")
                             Case 262143 ' 3.0
-                                DFF3xxxCount += 1
+                                DFF3003Count += 1
                                 TempEntry.FileType = 2
                                 ListView1.Items(i).SubItems.Add("DFF 3.0 (GTA:III)")
                             Case 784 ' 3.1
@@ -276,11 +276,11 @@ Public Class Form1
 
                         Select Case ExtComp
                             Case 134283263 ' 3.2
-                                TXD3003Count += 1
+                                TXD3200Count += 1
                                 TempEntry.FileType = 8
                                 ListView1.Items(i).SubItems.Add("TXD 3.2 (GTA:III)")
                             Case 262143 ' 3.0
-                                TXD3xxxCount += 1
+                                TXD3003Count += 1
                                 TempEntry.FileType = 9
                                 ListView1.Items(i).SubItems.Add("TXD 3.0 (GTA:III)")
                             Case 784 ' 3.1
@@ -347,15 +347,15 @@ Public Class Form1
                 ' ListView2 rows follow the designer order: 0–4 are the totals, 5 and 13 are
                 ' blank, 6–12 are DFF 3.0, 3.1, 3.2, 3.3, 3.4, 3.6 and unknown, and 14–20 are the
                 ' TXD rows in the same order. That is why the 3.2 counters go to rows 8 and 16.
-                ListView2.Items(8).SubItems(1).Text = DFF3003Count
-                ListView2.Items(6).SubItems(1).Text = DFF3xxxCount
+                ListView2.Items(8).SubItems(1).Text = DFF3200Count
+                ListView2.Items(6).SubItems(1).Text = DFF3003Count
                 ListView2.Items(7).SubItems(1).Text = DFF3100Count
                 ListView2.Items(9).SubItems(1).Text = DFF3302Count
                 ListView2.Items(10).SubItems(1).Text = DFF3403Count
                 ListView2.Items(11).SubItems(1).Text = DFF3603Count
                 ListView2.Items(12).SubItems(1).Text = DFFUnkCount
-                ListView2.Items(16).SubItems(1).Text = TXD3003Count
-                ListView2.Items(14).SubItems(1).Text = TXD3xxxCount
+                ListView2.Items(16).SubItems(1).Text = TXD3200Count
+                ListView2.Items(14).SubItems(1).Text = TXD3003Count
                 ListView2.Items(15).SubItems(1).Text = TXD3100Count
                 ListView2.Items(17).SubItems(1).Text = TXD3302Count
                 ListView2.Items(18).SubItems(1).Text = TXD3403Count
@@ -666,11 +666,11 @@ Public Class Form1
 
                     Select Case ExtFile
                         Case 134283263 ' 3.2
-                            DFF3003Count += 1
+                            DFF3200Count += 1
                             NewEntry.FileType = 1
                             ListView1.Items(TempInt2).SubItems.Add("DFF 3.2 (GTA:III)")
                         Case 262143 ' 3.0
-                            DFF3xxxCount += 1
+                            DFF3003Count += 1
                             NewEntry.FileType = 2
                             ListView1.Items(TempInt2).SubItems.Add("DFF 3.0 (GTA:III)")
                         Case 784 ' 3.1
@@ -703,11 +703,11 @@ Public Class Form1
 
                     Select Case ExtFile
                         Case 134283263 ' 3.2
-                            TXD3003Count += 1
+                            TXD3200Count += 1
                             NewEntry.FileType = 8
                             ListView1.Items(TempInt2).SubItems.Add("TXD 3.2 (GTA:III)")
                         Case 262143 ' 3.0
-                            TXD3xxxCount += 1
+                            TXD3003Count += 1
                             NewEntry.FileType = 9
                             ListView1.Items(TempInt2).SubItems.Add("TXD 3.0 (GTA:III)")
                         Case 784 ' 3.1
@@ -754,15 +754,15 @@ Public Class Form1
             ListView2.Items(4).SubItems(1).Text = OtherCount
             ' Same row mapping as in Open: the 3.2 counters belong to rows 8 and 16, and rows 5
             ' and 13 are blank.
-            ListView2.Items(8).SubItems(1).Text = DFF3003Count
-            ListView2.Items(6).SubItems(1).Text = DFF3xxxCount
+            ListView2.Items(8).SubItems(1).Text = DFF3200Count
+            ListView2.Items(6).SubItems(1).Text = DFF3003Count
             ListView2.Items(7).SubItems(1).Text = DFF3100Count
             ListView2.Items(9).SubItems(1).Text = DFF3302Count
             ListView2.Items(10).SubItems(1).Text = DFF3403Count
             ListView2.Items(11).SubItems(1).Text = DFF3603Count
             ListView2.Items(12).SubItems(1).Text = DFFUnkCount
-            ListView2.Items(16).SubItems(1).Text = TXD3003Count
-            ListView2.Items(14).SubItems(1).Text = TXD3xxxCount
+            ListView2.Items(16).SubItems(1).Text = TXD3200Count
+            ListView2.Items(14).SubItems(1).Text = TXD3003Count
             ListView2.Items(15).SubItems(1).Text = TXD3100Count
             ListView2.Items(17).SubItems(1).Text = TXD3302Count
             ListView2.Items(18).SubItems(1).Text = TXD3403Count
