@@ -211,9 +211,9 @@ Public Class Form1
                     ' FileSize is in KB, so the thresholds are 1 GB and 1 MB expressed in KB: 1536
                     ' → "1.5 MB", 512 → "512 KB".
                     If TempEntry.FileSize >= 1048576 Then
-                        fileSizeNotation = Math.Round(Val(TempEntry.FileSize) / 1048576, 0).ToString & " GB"
+                        fileSizeNotation = Math.Round(TempEntry.FileSize / 1048576, 0).ToString & " GB"
                     ElseIf TempEntry.FileSize >= 1024 Then
-                        fileSizeNotation = Math.Round(Val(TempEntry.FileSize) / 1024, 2).ToString & " MB"
+                        fileSizeNotation = Math.Round(TempEntry.FileSize / 1024, 2).ToString & " MB"
                     Else
                         fileSizeNotation = TempEntry.FileSize.ToString & " KB"
                     End If
@@ -378,7 +378,6 @@ Public Class Form1
     Private Sub ExtractFilesToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmExtract.Click
         ' extract files
         Dim ArchivesName, ExtractFileName As String
-        Dim ArchiveInfo As IO.FileInfo
         Dim ArchiveStream, ExtractStream As IO.FileStream
         Dim ArchiveReader As IO.BinaryReader
         Dim TempItem As ListViewItem
@@ -421,7 +420,6 @@ Public Class Form1
                 ArchiveStream = New IO.FileStream(ArchivesName, IO.FileMode.Open, IO.FileAccess.Read)
                 ArchiveStream.Seek(TempEntry.ArchiveOffset, IO.SeekOrigin.Begin)
                 ArchiveReader = New IO.BinaryReader(ArchiveStream)
-                ArchiveInfo = My.Computer.FileSystem.GetFileInfo(ArchivesName)
 
                 ' transfer binary info from archive to buffer
                 AllFile = New Byte((TempEntry.FileSize * 1024)) {}
@@ -465,7 +463,6 @@ Public Class Form1
             ' done
             lblFileCount.Text = extracted & " file(s) have been successfully extracted!"
             StatusStrip1.Refresh()
-            ListView1.Enabled = True
             ListView1.Enabled = True
             tsmAll.Enabled = True
             tsmExtract.Enabled = True
@@ -535,11 +532,10 @@ Public Class Form1
     Private Sub AddFilesToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AddFilesToolStripMenuItem.Click
         Dim TChooser As Object
         Dim NewEntry, TempEntry As DirEntry
-        Dim TempHeader, FinalHeader, TempID, TempOffset, TempSize As Byte()     ' section header
+        Dim TempHeader, TempID, TempOffset, TempSize As Byte()     ' section header
         Dim TempFileName As Byte()
-        Dim ConvUni32 As New System.Text.UnicodeEncoding
         Dim ConvEnc As New System.Text.ASCIIEncoding
-        Dim TempName, ArchiveName, DirName, TempSizeString As String
+        Dim TempName, ArchiveName, DirName As String
         Dim TempInt As Long
         Dim ArchiveStream, NewStream, ExtCheckStream As IO.FileStream
         Dim Extension As Byte()
@@ -828,9 +824,8 @@ Public Class Form1
 
     ' Delete
     Private Sub DeleteSelectionToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DeleteSelectionToolStripMenuItem.Click
-        Dim TempStream, ArchiveStream, DirStream As IO.FileStream
-        Dim File As Boolean
-        Dim TChooser, DeleteIterator, TempProgress As UInteger
+        Dim TempStream As IO.FileStream
+        Dim TChooser As UInteger
         Dim NewFileCount As Integer
         Dim NewID As Object
 
@@ -859,37 +854,17 @@ Public Class Form1
 
             ' create a temporary file stream which the dir file stream will write to
             TempStream = New IO.FileStream(IO.Path.ChangeExtension(openIMG.FileName, ".tmpd"), IO.FileMode.Create)
-            DeleteIterator = 0
             NewID = 0
-            Dim TempBuffer As Byte()
-            ReDim TempBuffer(TempStream.Length - 1)
-            TempStream.Read(TempBuffer, 0, TempStream.Length)
 
-
-            ' to maintain offset continuity in the dir file
-            File = False
-            TempProgress = 0
             Dim HeaderBuffer, OffsetBuffer, IDBuffer, SizeBuffer As Byte()    ' section header
             Dim TestOffset As Long
 
             ' for every item in listview
             For Each Item As ListViewItem In ListView1.Items
-                ' if this item was selected for deletion
-                If ListView1.SelectedItems.Contains(Item) Then
-                    ' alter the final file count and continue
-                    DeleteIterator += 1
-                Else
+                ' if this item was not selected for deletion
+                If Not ListView1.SelectedItems.Contains(Item) Then
                     ' retrieve the entry of this file
                     Dim TempEntry As DirEntry = Item.Tag
-
-                    ' when the first file staying around is found
-                    If File = False Then
-                        File = True
-
-                        ' transfer that file's ID
-                        TempProgress = TempEntry.InternalID - DeleteIterator
-                    End If
-
 
                     ' write to the archives
                     Dim ConvEnc As System.Text.ASCIIEncoding = New System.Text.ASCIIEncoding
@@ -970,7 +945,7 @@ Public Class Form1
         Dim TempStream, ImgStream, DirStream As IO.FileStream
         Dim ImgArchive As DirEntry
         Dim ImgOffset, ImgIterator As UInteger
-        Dim TempHeader, FinalHeader, TempID, TempOffset, TempSize As Byte()     ' section header
+        Dim TempHeader, TempID, TempOffset, TempSize As Byte()     ' section header
         Dim ConvEnc As System.Text.ASCIIEncoding
         Dim Item As ListViewItem
         Dim Iterator As Integer
