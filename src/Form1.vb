@@ -90,7 +90,7 @@ Public Class Form1
     Private Sub OpenArchiveToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmOpen.Click
         ' open archive
         Dim DirFile, ArchiveName As String
-        Dim AllFile, ExtFile As Byte()
+        Dim AllFile, VersionBytes As Byte()
         Dim DirInfo As IO.FileInfo
         Dim DirStream, ArchiveStream As IO.FileStream
         Dim DirReader As IO.BinaryReader
@@ -98,7 +98,7 @@ Public Class Form1
         Dim TempEntry As DirEntry
         Dim i As Integer
         Dim AdvProg As Integer
-        Dim ExtComp As ULong
+        Dim VersionWord As ULong
 
         ' have the user select the archive and make sure it's a valid file
         ArchiveName = openIMG.FileName
@@ -231,11 +231,11 @@ Public Class Form1
                         ' version values below. If the read finds no data, the buffer stays zero
                         ' and the entry falls into Case Else.
                         ArchiveStream.Seek(TempEntry.ArchiveOffset + 8, IO.SeekOrigin.Begin)
-                        ExtFile = New Byte() {0, 0, 0, 0, 0}
-                        ArchiveStream.Read(ExtFile, 0, 4)
-                        ExtComp = BitConverter.ToUInt32(ExtFile, 0)
+                        VersionBytes = New Byte() {0, 0, 0, 0, 0}
+                        ArchiveStream.Read(VersionBytes, 0, 4)
+                        VersionWord = BitConverter.ToUInt32(VersionBytes, 0)
 
-                        Select Case ExtComp
+                        Select Case VersionWord
                             Case 134283263 ' 3.2
                                 DFF3200Count += 1
                                 TempEntry.FileType = 1
@@ -270,11 +270,11 @@ Public Class Form1
                     ElseIf TempEntry.FileName.ToLower.IndexOf(".txd") <> -1 Then
                         TXDCount += 1
                         ArchiveStream.Seek(TempEntry.ArchiveOffset + 8, IO.SeekOrigin.Begin)
-                        ExtFile = New Byte() {0, 0, 0, 0, 0}
-                        ArchiveStream.Read(ExtFile, 0, 4)
-                        ExtComp = BitConverter.ToUInt32(ExtFile, 0)
+                        VersionBytes = New Byte() {0, 0, 0, 0, 0}
+                        ArchiveStream.Read(VersionBytes, 0, 4)
+                        VersionWord = BitConverter.ToUInt32(VersionBytes, 0)
 
-                        Select Case ExtComp
+                        Select Case VersionWord
                             Case 134283263 ' 3.2
                                 TXD3200Count += 1
                                 TempEntry.FileType = 8
@@ -530,24 +530,24 @@ Public Class Form1
 
     ' Add
     Private Sub AddFilesToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AddFilesToolStripMenuItem.Click
-        Dim TChooser As Object
+        Dim SelectedCount As Integer
         Dim NewEntry, TempEntry As DirEntry
         Dim TempHeader, TempID, TempOffset, TempSize As Byte()     ' section header
-        Dim TempFileName As Byte()
+        Dim FileData As Byte()
         Dim ConvEnc As New System.Text.ASCIIEncoding
         Dim TempName, ArchiveName, DirName As String
         Dim TempInt As Long
         Dim ArchiveStream, NewStream, ExtCheckStream As IO.FileStream
-        Dim Extension As Byte()
-        Dim ExtFile As ULong
+        Dim VersionBytes As Byte()
+        Dim VersionWord As ULong
         Dim SectorMult As Single
 
         ' let user choose file(s)
         lblFileCount.Text = "Waiting for user's response..."
         If openAdd.ShowDialog() = Windows.Forms.DialogResult.OK Then
             ' count the selected files
-            TChooser = openAdd.FileNames.Length
-            ProgressMain.Maximum = TChooser
+            SelectedCount = openAdd.FileNames.Length
+            ProgressMain.Maximum = SelectedCount
             ProgressMain.Step = 1
             ProgressMain.Value = 0
             ListView1.BeginUpdate()
@@ -559,10 +559,10 @@ Public Class Form1
             ' for every file, adjust to the byte boundary of the sector size (2048 bytes).
             For Each TempName In openAdd.FileNames
                 ' retrieve the file size and determine how many sectors the file takes
-                Dim TTT As Long = My.Computer.FileSystem.GetFileInfo(TempName).Length
+                Dim FileLength As Long = My.Computer.FileSystem.GetFileInfo(TempName).Length
                 ' The size is rounded up to whole 2048-byte sectors: 5000 bytes → 2.44 → 3 sectors
                 ' → FileSize 6 KB. An empty file gets 0 sectors and writes no data.
-                SectorMult = (TTT) / 2048.0F
+                SectorMult = FileLength / 2048.0F
                 If SectorMult <> Math.Truncate(SectorMult) Then
                     SectorMult = Math.Truncate(SectorMult) + 1
                 End If
@@ -590,17 +590,17 @@ Public Class Form1
                 ' read the file from the computer
                 NewStream = New IO.FileStream(TempName, IO.FileMode.Open, IO.FileAccess.Read)
                 Dim NewReader As IO.BinaryReader = New IO.BinaryReader(NewStream)
-                TempFileName = NewReader.ReadBytes(My.Computer.FileSystem.GetFileInfo(TempName).Length)
+                FileData = NewReader.ReadBytes(My.Computer.FileSystem.GetFileInfo(TempName).Length)
                 ' The buffer is padded with zeros to the sector boundary, plus one spare element,
                 ' so the full FileSize × 1024 bytes can be written.
-                ReDim Preserve TempFileName(NewEntry.FileSize * 1024)
+                ReDim Preserve FileData(NewEntry.FileSize * 1024)
                 NewReader.Close()
                 NewStream.Close()
 
                 ' write the contents of that file to the archive
                 ArchiveStream = New IO.FileStream(ArchiveName, IO.FileMode.OpenOrCreate)
                 ArchiveStream.Seek(NewEntry.ArchiveOffset, IO.SeekOrigin.Begin)
-                ArchiveStream.Write(TempFileName, 0, NewEntry.FileSize * 1024)
+                ArchiveStream.Write(FileData, 0, NewEntry.FileSize * 1024)
                 ArchiveStream.Close()
 
                 ' write to the archives
@@ -647,20 +647,20 @@ Public Class Form1
 
                 ' increment progress bar
                 ProgressMain.PerformStep()
-                lblFileCount.Text = "Currently added " & ProgressMain.Value & " / " & TChooser & " file(s)."
+                lblFileCount.Text = "Currently added " & ProgressMain.Value & " / " & SelectedCount & " file(s)."
                 StatusStrip1.Refresh()
 
-                ' get extension
+                ' get the file type
                 ExtCheckStream = New IO.FileStream(openIMG.FileName, IO.FileMode.Open, IO.FileAccess.Read)
                 FileCount += 1
                 If NewEntry.FileName.ToLower.IndexOf(".dff") <> -1 Then
                     DFFCount += 1
                     ExtCheckStream.Seek(NewEntry.ArchiveOffset + 8, IO.SeekOrigin.Begin)
-                    Extension = New Byte() {0, 0, 0, 0, 0}
-                    ExtCheckStream.Read(Extension, 0, 4)
-                    ExtFile = BitConverter.ToUInt32(Extension, 0)
+                    VersionBytes = New Byte() {0, 0, 0, 0, 0}
+                    ExtCheckStream.Read(VersionBytes, 0, 4)
+                    VersionWord = BitConverter.ToUInt32(VersionBytes, 0)
 
-                    Select Case ExtFile
+                    Select Case VersionWord
                         Case 134283263 ' 3.2
                             DFF3200Count += 1
                             NewEntry.FileType = 1
@@ -693,11 +693,11 @@ Public Class Form1
                 ElseIf NewEntry.FileName.ToLower.IndexOf(".txd") <> -1 Then
                     TXDCount += 1
                     ExtCheckStream.Seek(NewEntry.ArchiveOffset + 8, IO.SeekOrigin.Begin)
-                    Extension = New Byte() {0, 0, 0, 0, 0}
-                    ExtCheckStream.Read(Extension, 0, 4)
-                    ExtFile = BitConverter.ToUInt32(Extension, 0)
+                    VersionBytes = New Byte() {0, 0, 0, 0, 0}
+                    ExtCheckStream.Read(VersionBytes, 0, 4)
+                    VersionWord = BitConverter.ToUInt32(VersionBytes, 0)
 
-                    Select Case ExtFile
+                    Select Case VersionWord
                         Case 134283263 ' 3.2
                             TXD3200Count += 1
                             NewEntry.FileType = 8
@@ -825,27 +825,27 @@ Public Class Form1
     ' Delete
     Private Sub DeleteSelectionToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DeleteSelectionToolStripMenuItem.Click
         Dim TempStream As IO.FileStream
-        Dim TChooser As UInteger
+        Dim SelectedCount As UInteger
         Dim NewFileCount As Integer
-        Dim NewID As Object
+        Dim NewID As Integer
 
         ' setup
         ProgressMain.Value = 0
-        TChooser = ListView1.SelectedItems.Count
-        If TChooser = 0 Then
+        SelectedCount = ListView1.SelectedItems.Count
+        If SelectedCount = 0 Then
             lblFileCount.Text = "Delete from archive operation failed."
             MessageBox.Show("You have no items selected to delete.", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
             Return
         End If
 
         ' get the new file count
-        NewFileCount = ListView1.Items.Count - TChooser
+        NewFileCount = ListView1.Items.Count - SelectedCount
         ProgressMain.Step = 1
         ProgressMain.Maximum = NewFileCount
         lblFileCount.Text = "Waiting for user's response..."
 
         ' confirm deletion
-        If MessageBox.Show("Are you sure that you want to delete the " & TChooser & " selected file(s)?", "Delete Confirmation", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.Yes Then
+        If MessageBox.Show("Are you sure that you want to delete the " & SelectedCount & " selected file(s)?", "Delete Confirmation", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.Yes Then
             ListView1.BeginUpdate()
             ' The kept entries are renumbered and written in list order, so the list is put in DIR
             ' ID order first.
@@ -919,7 +919,7 @@ Public Class Form1
                     ListView1.Items.Remove(Item)
                     NewID += 1
                     ProgressMain.PerformStep()
-                    lblFileCount.Text = NewID & " / " & TChooser & " file(s) have been deleted (step 2/2)."
+                    lblFileCount.Text = NewID & " / " & SelectedCount & " file(s) have been deleted (step 2/2)."
                     StatusStrip1.Refresh()
                 Next
                 ProgressMain.Value = ProgressMain.Maximum
@@ -943,7 +943,7 @@ Public Class Form1
     ' Rebuild
     Private Sub RToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RToolStripMenuItem.Click
         Dim TempStream, ImgStream, DirStream As IO.FileStream
-        Dim ImgArchive As DirEntry
+        Dim ImgEntry As DirEntry
         Dim ImgOffset, ImgIterator As UInteger
         Dim TempHeader, TempID, TempOffset, TempSize As Byte()     ' section header
         Dim ConvEnc As System.Text.ASCIIEncoding
@@ -965,7 +965,7 @@ Public Class Form1
             TempStream = New IO.FileStream(openIMG.FileName, IO.FileMode.Open, IO.FileAccess.Read)
 
             ' reset variables and begin
-            ImgArchive = New DirEntry
+            ImgEntry = New DirEntry
             ImgOffset = 0
             ImgIterator = 0
             ProgressMain.Maximum = ListView1.Items.Count
@@ -974,20 +974,20 @@ Public Class Form1
             ' Each entry's data is copied into .tmpi back to back in list order, starting at 0,
             ' which drops any gaps. Example: sizes 4 KB and 6 KB → offsets 0 and 4096.
             For Each Item In ListView1.Items
-                ImgArchive = Item.Tag
-                TempStream.Seek(ImgArchive.ArchiveOffset, IO.SeekOrigin.Begin)
+                ImgEntry = Item.Tag
+                TempStream.Seek(ImgEntry.ArchiveOffset, IO.SeekOrigin.Begin)
                 Dim TempBuffer As Byte()
                 ' The buffer has FileSize × 1024 + 1 elements, and only FileSize × 1024 bytes are
                 ' copied.
-                ReDim TempBuffer(ImgArchive.FileSize * 1024)
-                TempStream.Read(TempBuffer, 0, ImgArchive.FileSize * 1024)
+                ReDim TempBuffer(ImgEntry.FileSize * 1024)
+                TempStream.Read(TempBuffer, 0, ImgEntry.FileSize * 1024)
 
                 ' write
                 ImgStream.Seek(ImgOffset, IO.SeekOrigin.Begin)
-                ImgStream.Write(TempBuffer, 0, ImgArchive.FileSize * 1024)
+                ImgStream.Write(TempBuffer, 0, ImgEntry.FileSize * 1024)
 
                 ' change offset value and write it to archive
-                ImgArchive.ArchiveOffset = ImgOffset
+                ImgEntry.ArchiveOffset = ImgOffset
                 Iterator = ImgIterator
                 ' With the list in DIR ID order, index ImgIterator is the current item.
                 ListView1.Items(Iterator).SubItems(3).Text = ImgOffset
@@ -998,9 +998,9 @@ Public Class Form1
                 ' the division is exact.
                 TestOffset = ImgOffset / 2048
                 TempOffset = BitConverter.GetBytes(TestOffset)
-                TestOffset = ImgArchive.FileSize / 2
+                TestOffset = ImgEntry.FileSize / 2
                 TempSize = BitConverter.GetBytes(TestOffset)
-                TempID = ConvEnc.GetBytes(ImgArchive.FileName.PadRight(24, vbNullChar))
+                TempID = ConvEnc.GetBytes(ImgEntry.FileName.PadRight(24, vbNullChar))
                 TempHeader = New Byte(32) {}
 
                 ' copy ID, Offset and size to the header byte array
@@ -1013,8 +1013,8 @@ Public Class Form1
                 DirStream.Write(TempHeader, 0, SizeofDirEntry)
 
                 ' place this archive back into the list
-                Item.Tag = ImgArchive
-                ImgOffset = ImgOffset + ImgArchive.FileSize * 1024
+                Item.Tag = ImgEntry
+                ImgOffset = ImgOffset + ImgEntry.FileSize * 1024
 
                 ' Increment Counters and Progress Bar
                 ProgressMain.PerformStep()
