@@ -484,9 +484,6 @@ Public Class Form1
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' allow cross-thread operations
         Control.CheckForIllegalCrossThreadCalls = False
-
-        ' assign columnclick event
-        AddHandler ListView1.ColumnClick, AddressOf ListView1_ColumnClick
     End Sub
 
     ' Close
